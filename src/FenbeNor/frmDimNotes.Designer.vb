@@ -211,7 +211,7 @@ Partial Class frmDimNotes
         Me.CheckBoxQuestions.AutoSize = True
         Me.CheckBoxQuestions.Checked = My.MySettings.Default.Questions
         Me.CheckBoxQuestions.CheckState = System.Windows.Forms.CheckState.Checked
-        Me.CheckBoxQuestions.DataBindings.Add(New System.Windows.Forms.Binding("Checked", My.MySettings.Default, "ChangeBothLoc", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.CheckBoxQuestions.DataBindings.Add(New System.Windows.Forms.Binding("Checked", My.MySettings.Default, "Questions", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
         Me.CheckBoxQuestions.Location = New System.Drawing.Point(6, 351)
         Me.CheckBoxQuestions.Name = "CheckBoxQuestions"
         Me.CheckBoxQuestions.Size = New System.Drawing.Size(155, 17)
