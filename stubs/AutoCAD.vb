@@ -162,7 +162,7 @@ Namespace Autodesk.AutoCAD.EditorInput
 
         ''' <summary>Reads entity numbers from one console line and keeps those the filter takes.</summary>
         Public Function GetSelection(options As PromptSelectionOptions, filter As SelectionFilter) As PromptSelectionResult
-            WriteMessage(options.MessageForAdding & ": ")
+            WriteMessage(options.MessageForAdding)
             Dim ids As New List(Of DatabaseServices.ObjectId)
             For Each word In If(Console.ReadLine(), "").Split({" "c, ","c}, StringSplitOptions.RemoveEmptyEntries)
                 Dim n As Integer

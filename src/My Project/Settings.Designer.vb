@@ -72,7 +72,7 @@ Namespace My
         End Property
 
         <Global.System.Configuration.UserScopedSettingAttribute(), _
-         Global.System.Configuration.DefaultSettingValueAttribute("309, 416")> _
+         Global.System.Configuration.DefaultSettingValueAttribute("325, 455")> _
         Public Property FormSize() As Global.System.Drawing.Size
             Get
                 Return CType(Me("FormSize"), Global.System.Drawing.Size)
