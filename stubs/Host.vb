@@ -5,6 +5,7 @@ Imports System.IO
 Imports System.Reflection
 Imports Autodesk.AutoCAD.ApplicationServices
 Imports Autodesk.AutoCAD.DatabaseServices
+Imports Autodesk.AutoCAD.EditorInput
 Imports Autodesk.AutoCAD.Runtime
 
 Module Host
@@ -40,13 +41,8 @@ Module Host
             Dim name = Console.ReadLine()?.Trim()
             If name Is Nothing OrElse name.ToUpperInvariant() = "QUIT" Then Exit Do
             If name.ToUpperInvariant() = "SELECT" Then
-                Console.Write("Select objects: ")
-                Dim ids As New List(Of ObjectId)
-                For Each word In If(Console.ReadLine(), "").Split({" "c, ","c}, StringSplitOptions.RemoveEmptyEntries)
-                    Dim n As Integer
-                    If Integer.TryParse(word, n) AndAlso n >= 1 AndAlso n <= db.Entities.Count Then ids.Add(New ObjectId(n))
-                Next
-                doc.Editor.SetImpliedSelection(ids.ToArray())
+                Dim picked = doc.Editor.GetSelection(New PromptSelectionOptions With {.MessageForAdding = "Select objects: "}, New SelectionFilter({}))
+                doc.Editor.SetImpliedSelection(If(picked.Value?.GetObjectIds(), {}))
             ElseIf commands.ContainsKey(name) Then
                 commands(name)()
             ElseIf name <> "" Then
