@@ -16,7 +16,7 @@ Module Host
             Dim fields = line.Split({ControlChars.Tab}, 2)
             If fields(0) = "DIMENSION" Then
                 db.Entities.Add(New Dimension(If(fields.Length > 1, fields(1), "")))
-            ElseIf fields(0) <> "" Then
+            Else
                 db.Entities.Add(New Entity(fields(0)))
             End If
         Next
