@@ -61,8 +61,10 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         End Function
     End Class
 
-    ''' <summary>Hands out the drawing's own entities; Abort puts back the dimension texts.</summary>
+    ''' <summary>Hands out the drawing's own entities; Abort, or Dispose before Commit, puts back the dimension texts.</summary>
     Public Class Transaction
+        Implements IDisposable
+
         Private ReadOnly db As Database
         Private ReadOnly oldTexts As New Dictionary(Of Dimension, String)
 
@@ -86,6 +88,10 @@ Namespace Autodesk.AutoCAD.DatabaseServices
                 pair.Key.DimensionText = pair.Value
             Next
             oldTexts.Clear()
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Abort()
         End Sub
     End Class
 

@@ -156,7 +156,7 @@ Public Class JobTests
         Assert.Equal({My.Resources.Resource_ReturnAfter2 & "n", My.Resources.Resource_ReturnAfter2 & "n"}, {DimText(1), DimText(2)})
         Assert.Equal("LINE", Drawing.Entities(2).DxfName)
         My.Settings.Reload()
-        Assert.Equal({"n", "True"}, {My.Settings.SelectedNote, CStr(My.Settings.ReplaceLocation)})
+        Assert.Equal({"n", "True", "False"}, {My.Settings.SelectedNote, CStr(My.Settings.ReplaceLocation), CStr(My.Settings.Questions)})
         Assert.True(File.Exists(Folder & My.Resources.Resource_UnslashedNoteFile))
     End Sub
 

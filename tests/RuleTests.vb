@@ -57,17 +57,18 @@ Public Class RuleTests
                         f.ButtonAdd.PerformClick()
                         f.CheckBoxQuestions.Checked = False
                         f.ButtonAdd.PerformClick()
+                        f.ButtonAdd.PerformClick()
                         f.ButtonOK.PerformClick()
-                    End Sub, Enter("asked"), Answer(DialogResult.Yes), Answer(DialogResult.Yes), Enter("unasked"))
+                    End Sub, Enter("asked"), Answer(DialogResult.Yes), Answer(DialogResult.Yes), Enter("unasked"), Enter("5"" wide"))
         Dim notesFile = Folder & My.Resources.Resource_UnslashedNoteFile
         Dim rows = File.ReadAllLines(notesFile)
-        Assert.Equal({3, 2}, rows.Select(Function(row) row.Split(My.Resources.Resource_Semicolon(0)).Length))
+        Assert.Equal({3, 2, 2}, rows.Select(Function(row) row.Split(My.Resources.Resource_Semicolon(0)).Length))
         File.AppendAllLines(notesFile, {My.Resources.Resource_Semicolon & "Top", "bare"})
         Dim frm = RunDimNotes(Nothing)
         Dim d = My.Resources.Resource_Default
-        Assert.Equal({"asked", "unasked", "bare"}, frm.ListBox1.Items.Cast(Of String)())
-        Assert.Equal({"Right", d, d}, frm.sLocationList)
-        Assert.Equal({My.Resources.Resource_ReplaceBoth, d, d}, frm.sReplaceList)
+        Assert.Equal({"asked", "unasked", "5"" wide", "bare"}, frm.ListBox1.Items.Cast(Of String)())
+        Assert.Equal({"Right", d, d, d}, frm.sLocationList)
+        Assert.Equal({My.Resources.Resource_ReplaceBoth, d, d, d}, frm.sReplaceList)
     End Sub
 
     <Fact>

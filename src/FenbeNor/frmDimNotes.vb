@@ -114,7 +114,7 @@ Public Class frmDimNotes
             Dim iCnt As Integer = 0
             Dim writeline As String
             For Each item As String In ListBox1.Items
-                writeline = My.Resources.Resource_DoubleQuotes + item + My.Resources.Resource_DoubleQuotes
+                writeline = My.Resources.Resource_DoubleQuotes + item.Replace(My.Resources.Resource_DoubleQuotes, My.Resources.Resource_DoubleQuotes + My.Resources.Resource_DoubleQuotes) + My.Resources.Resource_DoubleQuotes
                 writeline = writeline + My.Resources.Resource_SemicolonQuote + sLocationList(iCnt) + My.Resources.Resource_DoubleQuotes
 
                 ' The third field is left out when it equals the default. FillList reads a missing
@@ -251,6 +251,8 @@ Public Class frmDimNotes
                 Catch ex As Autodesk.AutoCAD.Runtime.Exception
                     ed.WriteMessage(ex.Message)
                     tr.Abort()
+                Finally
+                    tr.Dispose()
                 End Try
             End If
         Catch ex As Autodesk.AutoCAD.Runtime.Exception
