@@ -130,7 +130,7 @@ Public Class frmDimNotes
     End Sub
 
     'Apply note to the selected dimensions
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
+    Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
 
         Dim sText As String = CStr(ListBox1.SelectedItem)
 
@@ -263,7 +263,7 @@ Public Class frmDimNotes
     End Sub
 
     'Add note
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonAdd.Click
+    Private Sub ButtonAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonAdd.Click
         Try
             Dim sTemp As String = InputBox(My.Resources.Resource_AddNote, My.Resources.Resource_TitleAddNote, My.Resources.Resource_Default)
             If sTemp <> My.Resources.Resource_Default Then
@@ -311,7 +311,7 @@ Public Class frmDimNotes
     End Sub
 
     'Delete note
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDelete.Click
+    Private Sub ButtonDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDelete.Click
         If ListBox1.SelectedIndex <> -1 Then
             Dim i As Integer = ListBox1.SelectedIndex
             Try
@@ -338,7 +338,7 @@ Public Class frmDimNotes
     End Sub
 
     'Edit Note
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonEdit.Click
+    Private Sub ButtonEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonEdit.Click
         If ListBox1.SelectedIndex <> -1 Then
             Try
                 Dim sTemp As String = InputBox(My.Resources.Resource_AddNote, My.Resources.Resource_TitleAddNote, CStr(ListBox1.SelectedItem))
@@ -402,7 +402,7 @@ Public Class frmDimNotes
         selectionRes = ed.GetSelection(selOpts, selFilter)
     End Sub
 
-    Private Sub ButtonSettings_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSettings.Click
+    Private Sub ButtonSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSettings.Click
         FolderBrowserDialog1.SelectedPath = My.Settings.NotePath
         FolderBrowserDialog1.Description = My.Resources.Resource_SelectNotePath
 
