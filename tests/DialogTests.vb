@@ -2,8 +2,8 @@ Imports System.IO
 Imports Autodesk.AutoCAD.EditorInput
 Imports FenbeNor
 
-''' <summary>One test a job of shared/JOBS.md, through the host's load and the DIMNOTES command.</summary>
-Public Class JobTests
+''' <summary>One test for each thing the plug-in does, through the host's load and the DIMNOTES command.</summary>
+Public Class DialogTests
     Inherits PluginTest
 
     <Fact>
